@@ -16,7 +16,7 @@ Public Class Form1
     ''' <summary>
     ''' Rows 0 to rows are the playfield, and rows + 1 holds the floor line.
     ''' </summary>
-    Private screenlines(rows + 2) As String
+    Private screenlines(rows + 1) As String
     Private collums As Integer = 100
     Private rowtext As String
     Private cntr As Integer
@@ -107,7 +107,7 @@ Public Class Form1
     End Function
     Public Function RandomNumber(ByVal MaxNumber As Integer, ByVal Optional MinNumber As Integer = 0) As Integer
 
-        Dim Generator As New Random(System.DateTime.Now.Millisecond)
+        Static Generator As New Random(System.DateTime.Now.Millisecond)
         Dim swap As Integer
         ' Callers may pass the bounds in either order. Random.Next excludes the upper bound.
         If MinNumber > MaxNumber Then
@@ -281,5 +281,9 @@ Public Class Form1
 
     Private Sub QuitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles QuitToolStripMenuItem.Click
         Close()
+    End Sub
+
+    Private Sub AboutSnakeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutSnakeToolStripMenuItem.Click
+        MsgBox(My.Application.Info.ProductName & " " & My.Application.Info.Version.ToString)
     End Sub
 End Class
