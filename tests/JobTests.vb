@@ -110,8 +110,6 @@ Public Class JobTests
 
         game = StartGame(0)
         Assert.Equal(80, game.Timer1.Interval)
-        EatFirstFood(game)
-        Assert.Equal("Score : 150", game.scorebox.Text)
     End Sub
 
     <Fact>

@@ -1,4 +1,3 @@
-
 Namespace My
 
     Partial Friend Class MyApplication
