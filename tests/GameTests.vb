@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Snake.My
 Imports Xunit
 
-Public Class JobTests
+Public Class GameTests
     Implements IDisposable
     Private Const Hidden = BindingFlags.NonPublic Or BindingFlags.Instance
     Private messages As New List(Of String)
