@@ -168,7 +168,7 @@ Public Class Form1
             For i = 1 To bodies
                 screenlines(oldypos(oldypos.Count - i)) = screenlines(oldypos(oldypos.Count - i)).Remove(oldxpos(oldxpos.Count - i) + 1, 1)
                 screenlines(oldypos(oldypos.Count - i)) = screenlines(oldypos(oldypos.Count - i)).Insert(oldxpos(oldxpos.Count - i) + 1, "O")
-                ' Keys use "y" & "x" & "x" order and must match the format in makefood and in the
+                ' Keys use y & "x" & x order and must match the format in makefood and in the
                 ' collision check.
                 currentposs.Add(oldypos(oldypos.Count - i) & "x" & oldxpos(oldxpos.Count - i))
             Next
